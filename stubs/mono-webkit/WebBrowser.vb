@@ -1,8 +1,8 @@
 ' STAND-IN, not a real HTML engine. Mono's WebBrowser control, started with
 ' MONO_BROWSER_ENGINE=webkit, loads the assembly "mono-webkit" and creates Mono.WebKit.WebBrowser
 ' as its engine. Debian ships no engine, so this one draws nothing: it finishes every navigation
-' at once, keeps the HTML that the page's body is given, gives it back, and writes it to standard
-' output. Every other call does nothing and returns its type's default.
+' and reload at once, keeps the HTML that the page's body is given, gives it back, and writes it
+' to standard output. Every other call does nothing and returns its type's default.
 ' Visual Basic can't implement Mono.WebBrowser.IWebBrowser (an event of its delegate returns a
 ' value), so a RealProxy answers all of the engine's interfaces by method name.
 
@@ -27,6 +27,7 @@ Public Class Engine
 
     Private loadFinished As [Delegate]
     Private bodyHtml As String = ""
+    Private url As String
 
     Public Sub New(ByVal serverType As Type)
         MyBase.New(serverType)
@@ -46,9 +47,11 @@ Public Class Engine
                 result = GetTransparentProxy()
             Case "add_LoadFinished"
                 loadFinished = [Delegate].Combine(loadFinished, CType(methodCall.Args(0), [Delegate]))
-            Case "Go"
+            Case "Go", "Reload"
+                ' Mono's control reloads whenever a dialog disables the form: that finishes at once too.
+                If methodCall.MethodName = "Go" Then url = CStr(methodCall.Args(0))
                 If loadFinished IsNot Nothing Then
-                    loadFinished.DynamicInvoke(GetTransparentProxy(), New Global.Mono.WebBrowser.LoadFinishedEventArgs(CStr(methodCall.Args(0))))
+                    loadFinished.DynamicInvoke(GetTransparentProxy(), New Global.Mono.WebBrowser.LoadFinishedEventArgs(url))
                 End If
             Case "set_InnerHTML"
                 bodyHtml = CStr(methodCall.Args(0))
