@@ -122,6 +122,45 @@ Public Class Form1Tests
         Assert.Contains("</td>" & Dots(5) & "<td>11 </td>" & Dots(4) & "<td>23 32 73 </td>" & Dots(3) & "<td>49 </td></tr>", Page)
     End Sub
 
+    <Fact>
+    Public Sub FileMenu_LoadRendersDrawsAndSaveWritesTheBox()
+        Dim file As ToolStripMenuItem = CType(form.MainMenuStrip.Items(0), ToolStripMenuItem)
+        Dim draws As String = IO.Path.Combine(IO.Path.GetTempPath(), "vtrac-draws.txt")
+        IO.File.WriteAllText(draws, "0102030405" & vbLf)
+
+        AnswerFileDialog(draws)
+        file.DropDownItems(0).PerformClick()
+
+        Assert.Equal("01 02 03 04 05 ", Box.Lines(0))
+        Assert.Contains("<tr><td>01 02 03 04 05 </td>", Page)
+
+        Dim saved As String = IO.Path.Combine(IO.Path.GetTempPath(), "vtrac-saved.txt")
+        IO.File.Delete(saved)
+        AnswerFileDialog(saved)
+        file.DropDownItems(1).PerformClick()
+
+        Assert.Equal(Box.Text.Replace(vbCr, ""), IO.File.ReadAllText(saved).Replace(vbCr, ""))
+    End Sub
+
+    ''' <summary>Once the next dialog opens, types the file name into it and presses Enter.</summary>
+    Private Shared Sub AnswerFileDialog(ByVal fileName As String)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick,
+            Sub()
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(open) open.Modal)
+                If dialog Is Nothing Then Return
+                timer.Dispose()
+                Dim controls As Control() = AllControls(dialog).ToArray()
+                controls.OfType(Of ComboBox).First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                dialog.AcceptButton.PerformClick()
+            End Sub
+        timer.Start()
+    End Sub
+
+    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control).SelectMany(Function(child) {child}.Concat(AllControls(child)))
+    End Function
+
     Private Shared Function Dots(ByVal count As Integer) As String
         Return String.Concat(Enumerable.Repeat("<td>.</td>", count))
     End Function
