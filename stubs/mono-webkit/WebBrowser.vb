@@ -50,9 +50,7 @@ Public Class Engine
             Case "Go", "Reload"
                 ' Mono's control reloads whenever a dialog disables the form: that finishes at once too.
                 If methodCall.MethodName = "Go" Then url = CStr(methodCall.Args(0))
-                If loadFinished IsNot Nothing Then
-                    loadFinished.DynamicInvoke(GetTransparentProxy(), New Global.Mono.WebBrowser.LoadFinishedEventArgs(url))
-                End If
+                loadFinished?.DynamicInvoke(GetTransparentProxy(), New Global.Mono.WebBrowser.LoadFinishedEventArgs(url))
             Case "set_InnerHTML"
                 bodyHtml = CStr(methodCall.Args(0))
                 Console.WriteLine(bodyHtml)
