@@ -12,11 +12,12 @@ Public Class Form1
         OpenFileDialog1.FilterIndex = 1
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.Multiselect = False
-        If OpenFileDialog1.ShowDialog() Then
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             Try
                 RichTextBox1.LoadFile(OpenFileDialog1.FileName, RichTextBoxStreamType.PlainText)
 
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
 
         End If
@@ -28,10 +29,11 @@ Public Class Form1
         SaveFileDialog1.Filter = "Text Files (*.txt)|*.txt"
         SaveFileDialog1.FilterIndex = 1
         SaveFileDialog1.FileName = ""
-        If SaveFileDialog1.ShowDialog() Then
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
             Try
                 RichTextBox1.SaveFile(SaveFileDialog1.FileName, RichTextBoxStreamType.PlainText)
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
 
         End If

@@ -128,7 +128,7 @@ Public Class Form1Tests
         Dim draws As String = IO.Path.Combine(IO.Path.GetTempPath(), "vtrac-draws.txt")
         IO.File.WriteAllText(draws, "0102030405" & vbLf)
 
-        AnswerFileDialog(draws)
+        AnswerDialogs(FileName(draws))
         file.DropDownItems(0).PerformClick()
 
         Assert.Equal("01 02 03 04 05 ", Box.Lines(0))
@@ -136,26 +136,45 @@ Public Class Form1Tests
 
         Dim saved As String = IO.Path.Combine(IO.Path.GetTempPath(), "vtrac-saved.txt")
         IO.File.Delete(saved)
-        AnswerFileDialog(saved)
+        AnswerDialogs(FileName(saved))
         file.DropDownItems(1).PerformClick()
 
         Assert.Equal(Box.Text.Replace(vbCr, ""), IO.File.ReadAllText(saved).Replace(vbCr, ""))
+
+        ' A save that fails says so.
+        Dim message As Form = Nothing
+        AnswerDialogs(FileName("/proc/vtrac-saved.txt"),
+                      Sub(box)
+                          message = box
+                          box.Close()
+                      End Sub)
+        file.DropDownItems(1).PerformClick()
+
+        Assert.NotNull(message)
     End Sub
 
-    ''' <summary>Once the next dialog opens, types the file name into it and presses Enter.</summary>
-    Private Shared Sub AnswerFileDialog(ByVal fileName As String)
+    ''' <summary>Answers the dialogs that open next, in turn, one answer to each.</summary>
+    Private Shared Sub AnswerDialogs(ByVal ParamArray answers As Action(Of Form)())
+        Dim answered As New List(Of Form)
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick,
             Sub()
-                Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(open) open.Modal)
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(open) open.Modal AndAlso Not answered.Contains(open))
                 If dialog Is Nothing Then Return
-                timer.Dispose()
-                Dim controls As Control() = AllControls(dialog).ToArray()
-                controls.OfType(Of ComboBox).First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
-                dialog.AcceptButton.PerformClick()
+                answered.Add(dialog)
+                If answered.Count = answers.Length Then timer.Dispose()
+                answers(answered.Count - 1)(dialog)
             End Sub
         timer.Start()
     End Sub
+
+    ''' <summary>Types the file name into a file dialog and presses its accept button.</summary>
+    Private Shared Function FileName(ByVal name As String) As Action(Of Form)
+        Return Sub(dialog)
+                   AllControls(dialog).OfType(Of ComboBox).First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = name
+                   dialog.AcceptButton.PerformClick()
+               End Sub
+    End Function
 
     Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(child) {child}.Concat(AllControls(child)))
