@@ -201,8 +201,8 @@ Public Class Form1
     End Sub
     Private Sub UpdateHTML()
         Dim ballFactor As Integer = 0
+        Dim middleBall(0 To 1) As Integer
         Dim lowBall(0 To 1) As Integer
-        Dim varBall(0 To 1) As Integer
         Dim highBall(0 To 1) As Integer
         Dim d As Double
         Dim v As Double
@@ -259,18 +259,18 @@ Public Class Form1
         RichTextBox1.SelectionStart = Len(Nn)
         d = NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value)
         v = NumericUpDown2.Value + 2 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value)
-        varBall(0) = NumericUpDown2.Value
+        lowBall(0) = NumericUpDown2.Value
         ' When the one-third point d is a whole number, d itself falls in the middle band, so the
         ' low band ends at d - 1. With Low 1 and High 49, d = 17, giving L(1-16) M(17-33)
         ' H(34-49).
         If Int(NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value)) = (NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value)) Then
-            varBall(1) = Int(NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value) - 1)
+            lowBall(1) = Int(NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value) - 1)
         Else
-            varBall(1) = Int(NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value))
+            lowBall(1) = Int(NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value))
         End If
-        lowBall(0) = varBall(1) + 1
-        lowBall(1) = Int(NumericUpDown2.Value + 2 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value))
-        highBall(0) = lowBall(1) + 1
+        middleBall(0) = lowBall(1) + 1
+        middleBall(1) = Int(NumericUpDown2.Value + 2 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value))
+        highBall(0) = middleBall(1) + 1
         highBall(1) = NumericUpDown3.Value
         Dim tablecode As String = "<table style=""width:100%; font-family:Verdana; font-size:10pt; text-align:center;"">" & _
         "<tr>" & _
@@ -278,7 +278,7 @@ Public Class Form1
                 "Draw" & _
             "</td>" & _
              "<td>" & _
-                "Code<br/>Range&nbsp;L(" & varBall(0).ToString & "-" & varBall(1).ToString & ")&nbsp;M(" & lowBall(0).ToString & "-" & lowBall(1).ToString & ")&nbsp;H(" & highBall(0).ToString & "-" & highBall(1).ToString & ")" & _
+                "Code<br/>Range&nbsp;L(" & lowBall(0).ToString & "-" & lowBall(1).ToString & ")&nbsp;M(" & middleBall(0).ToString & "-" & middleBall(1).ToString & ")&nbsp;H(" & highBall(0).ToString & "-" & highBall(1).ToString & ")" & _
             "</td>" & _
             "<td>" & _
                 "v11" & _
