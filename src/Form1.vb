@@ -209,13 +209,13 @@ Public Class Form1
         Dim labelstring As String
         Dim Nn As String = ""
         Dim convertedtext As String = ""
-        Dim str1 As String = ""
-        Dim str2 As String = "0"
-        Dim str3 As String = ""
-        Dim str4 As String = "0"
-        Dim str5 As String = ""
-        Dim str6 As String = "0"
-        Dim str7 As String = ""
+        Dim drawNumbers As String = ""
+        Dim lowCount As String = "0"
+        Dim lowParity As String = ""
+        Dim middleCount As String = "0"
+        Dim middleParity As String = ""
+        Dim highCount As String = "0"
+        Dim highParity As String = ""
         Dim vtrac(0 To 14) As String
         labelstring = ""
         For i = 1 To RichTextBox1.TextLength
@@ -328,29 +328,29 @@ Public Class Form1
         "</tr>"
         labelstring = tablecode
         For i = 1 To Int(Len(convertedtext) / 2)
-            str1 = str1 & Mid(convertedtext, 2 * i - 1, 2) & " "
+            drawNumbers = drawNumbers & Mid(convertedtext, 2 * i - 1, 2) & " "
             ' Bands compare against the fractional d and v, not the integer bounds in the header.
             ' Both use the same cut points, so labels and counts agree.
             If Val(Mid(convertedtext, 2 * i - 1, 2)) < d Then
-                str2 = (Val(str2) + 1).ToString
+                lowCount = (Val(lowCount) + 1).ToString
                 If ModulusRemainder(Val(Mid(convertedtext, 2 * i - 1, 2)), 2) = 0 Then
-                    str3 = str3 & "e"
+                    lowParity = lowParity & "e"
                 Else
-                    str3 = str3 & "o"
+                    lowParity = lowParity & "o"
                 End If
             ElseIf Val(Mid(convertedtext, 2 * i - 1, 2)) >= d And Val(Mid(convertedtext, 2 * i - 1, 2)) <= v Then
-                str4 = (Val(str4) + 1).ToString
+                middleCount = (Val(middleCount) + 1).ToString
                 If ModulusRemainder(Val(Mid(convertedtext, 2 * i - 1, 2)), 2) = 0 Then
-                    str5 = str5 & "e"
+                    middleParity = middleParity & "e"
                 Else
-                    str5 = str5 & "o"
+                    middleParity = middleParity & "o"
                 End If
             Else
-                str6 = (Val(str6) + 1).ToString
+                highCount = (Val(highCount) + 1).ToString
                 If ModulusRemainder(Val(Mid(convertedtext, 2 * i - 1, 2)), 2) = 0 Then
-                    str7 = str7 & "e"
+                    highParity = highParity & "e"
                 Else
-                    str7 = str7 & "o"
+                    highParity = highParity & "o"
                 End If
             End If
             ' "." marks an empty column. Numbers in the same group are appended with a trailing
@@ -364,22 +364,22 @@ Public Class Form1
             ' reset for the next draw.
             If ModulusRemainder(i, NumericUpDown1.Value) = 0 Then
                 labelstring = labelstring & "<tr>"
-                labelstring = labelstring & "<td>" & str1 & "</td>"
+                labelstring = labelstring & "<td>" & drawNumbers & "</td>"
                 ' Renders as count plus parity letters per band in draw order, for example "2eo 1o
                 ' 2ee".
-                labelstring = labelstring & "<td>" & str2 & str3 & "&nbsp;" & str4 & str5 & "&nbsp;" & str6 & str7 & "</td>"
+                labelstring = labelstring & "<td>" & lowCount & lowParity & "&nbsp;" & middleCount & middleParity & "&nbsp;" & highCount & highParity & "</td>"
                 For y = 0 To 14
                     labelstring = labelstring & "<td>" & vtrac(y) & "</td>"
                     vtrac(y) = "."
                 Next
                 labelstring = labelstring & "</tr>"
-                str1 = ""
-                str2 = "0"
-                str3 = ""
-                str4 = "0"
-                str5 = ""
-                str6 = "0"
-                str7 = ""
+                drawNumbers = ""
+                lowCount = "0"
+                lowParity = ""
+                middleCount = "0"
+                middleParity = ""
+                highCount = "0"
+                highParity = ""
             End If
         Next
         labelstring = labelstring & "</table>"
