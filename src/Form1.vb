@@ -200,14 +200,14 @@ Public Class Form1
         UpdateHTML()
     End Sub
     Private Sub UpdateHTML()
-        Dim ballFactor As Integer = 0
+        Dim digitCount As Integer = 0
         Dim middleBall(0 To 1) As Integer
         Dim lowBall(0 To 1) As Integer
         Dim highBall(0 To 1) As Integer
         Dim d As Double
         Dim v As Double
         Dim labelstring As String
-        Dim Nn As String = ""
+        Dim groupedText As String = ""
         Dim convertedtext As String = ""
         Dim drawNumbers As String = ""
         Dim lowCount As String = "0"
@@ -222,16 +222,16 @@ Public Class Form1
             ' Every digit counts and everything else is ignored. Numbers are read as consecutive
             ' digit pairs, so single-digit numbers must be typed with a leading zero, as in "07".
             If Asc(Mid(RichTextBox1.Text, i, 1)) >= Asc("0") And Asc(Mid(RichTextBox1.Text, i, 1)) <= Asc("9") Then
-                ballFactor = ballFactor + 1
-                Nn = Nn & Mid(RichTextBox1.Text, i, 1)
+                digitCount = digitCount + 1
+                groupedText = groupedText & Mid(RichTextBox1.Text, i, 1)
                 convertedtext = convertedtext & Mid(RichTextBox1.Text, i, 1)
-                If ModulusRemainder(ballFactor, 2) = 0 Then
-                    Nn = Nn & " "
+                If ModulusRemainder(digitCount, 2) = 0 Then
+                    groupedText = groupedText & " "
                 End If
                 ' Breaks the line after every pick-size numbers. For pick size 5 that is every 10
                 ' digits.
-                If ModulusRemainder(ballFactor, 2 * NumericUpDown1.Value) = 0 Then
-                    Nn = Nn & vbCrLf
+                If ModulusRemainder(digitCount, 2 * NumericUpDown1.Value) = 0 Then
+                    groupedText = groupedText & vbCrLf
                 End If
 
 
@@ -255,8 +255,8 @@ Public Class Form1
 
         ' Setting Text raises TextChanged, which runs UpdateHTML again. That pass sees only
         ' digits, spaces and line breaks, so it rebuilds the same grouping.
-        RichTextBox1.Text = Nn
-        RichTextBox1.SelectionStart = Len(Nn)
+        RichTextBox1.Text = groupedText
+        RichTextBox1.SelectionStart = Len(groupedText)
         d = NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value)
         v = NumericUpDown2.Value + 2 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value)
         lowBall(0) = NumericUpDown2.Value
