@@ -263,13 +263,13 @@ Public Class Form1
         ' When the one-third point d is a whole number, d itself falls in the middle band, so the
         ' low band ends at d - 1. With Low 1 and High 49, d = 17, giving L(1-16) M(17-33)
         ' H(34-49).
-        If Int(NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value)) = (NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value)) Then
-            lowBall(1) = Int(NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value) - 1)
+        If Int(d) = d Then
+            lowBall(1) = Int(d - 1)
         Else
-            lowBall(1) = Int(NumericUpDown2.Value + 1 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value))
+            lowBall(1) = Int(d)
         End If
         middleBall(0) = lowBall(1) + 1
-        middleBall(1) = Int(NumericUpDown2.Value + 2 / 3 * (NumericUpDown3.Value - NumericUpDown2.Value))
+        middleBall(1) = Int(v)
         highBall(0) = middleBall(1) + 1
         highBall(1) = NumericUpDown3.Value
         Dim tablecode As String = "<table style=""width:100%; font-family:Verdana; font-size:10pt; text-align:center;"">" & _
